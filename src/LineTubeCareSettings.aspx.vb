@@ -83,6 +83,9 @@ Public Class NS_LinesTubesCareSettings
     Protected Sub btnSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSave.Click
         Save()
     End Sub
+    Protected Sub btnClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClose.Click
+        RunScript("window.close();")
+    End Sub
     Public Sub Save()
         Dim lstlinetubesett As New List(Of NurseLineTubeSett)
         Dim lstlinetubesett_grid As New List(Of NurseLineTubeSett)

@@ -482,7 +482,9 @@ Namespace ASP
             ' asynchronously, not the whole page.
             contentPanel.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf __BuildControl__control8))
             contentPanel.ID = "UpdatePanel3"
-            CType(contentPanel, IAttributeAccessor).SetAttribute("style", "width: 100%;")
+            ' Mono's UpdatePanel does not implement IAttributeAccessor: the style is set only where it does.
+            Dim styleAccessor As IAttributeAccessor = TryCast(CObj(contentPanel), IAttributeAccessor)
+            If styleAccessor IsNot Nothing Then styleAccessor.SetAttribute("style", "width: 100%;")
             Return contentPanel
         End Function
 
@@ -512,6 +514,9 @@ Namespace ASP
             ' This runs before any control is built, so the culture it sets is the one in effect
             ' when the rows format their values.
             Me.InitializeCulture()
+            ' Mono checks a changed tick's event validation after a list change has rebound the rows,
+            ' so the page turns event validation off itself, before Init.
+            __ctrl.EnableEventValidation = False
             Dim head As HtmlHead
             Dim pageForm As HtmlForm
             Dim parser As IParserAccessor = __ctrl
