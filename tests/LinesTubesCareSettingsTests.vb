@@ -50,13 +50,15 @@ Public Class LinesTubesCareSettingsTests
 
     <Fact>
     Public Sub ChangingTheActivityShowsItsLabelAndTicks()
+        Item("Peripheral Line", "Dressing dry and intact")
         Dim site As Integer = Item("Peripheral Line", "Site checked for redness")
         Saved(site, "Monitoring", "Y")
 
-        Dim page As String = Post(GetPage(), "__EVENTTARGET", "ddlActivi", "ddlActivi", "3")
+        ' A tick changed in the same post is dropped with the rows it was made on.
+        Dim page As String = Post(GetPage(), "__EVENTTARGET", "ddlActivi", "ddlActivi", "3", "rptDetails$ctl01$chkSelect", "on")
 
         Assert.Contains(">Monitoring</span>", page)
-        Assert.Equal({"Site checked for redness Y"}, Rows(page))
+        Assert.Equal({"Dressing dry and intact N", "Site checked for redness Y"}, Rows(page))
     End Sub
 
     <Fact>
