@@ -74,7 +74,11 @@ Public Class NS_LinesTubesCareSettings
             rptDetails.DataBind()
 
         Catch ex As Exception
-
+            _genFun.AddToLogFile("LoadLineTubDetls " & ex.Message, Nothing, "", "")
+            _genFun.RunScript(Me, "ShowError('Error','Failed to load data');", False)
+            ' The rows left from the previous search must not be saved under the new choice.
+            rptDetails.DataSource = Nothing
+            rptDetails.DataBind()
         End Try
     End Sub
     Protected Sub btnSearch_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSearch.Click
@@ -141,6 +145,8 @@ Public Class NS_LinesTubesCareSettings
             End If
 
         Catch ex As Exception
+            _genFun.AddToLogFile("Save " & ex.Message, Nothing, "", "")
+            RunScript("ShowError('Error','Failed to save');")
         End Try
     End Sub
     Private Sub RunScript(ByVal Script As String, Optional ByVal addScriptTag As Boolean = False)

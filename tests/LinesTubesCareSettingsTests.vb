@@ -5,8 +5,9 @@
 Public Class LinesTubesCareSettingsTests
 
     Private Shared ReadOnly PageUrl As String = "http://127.0.0.1:" & If(Environment.GetEnvironmentVariable("PORT"), "8080") & "/NS/LinesTubesCareSettings.aspx"
+    ' Unpooled, so that a test that ends the site's connections leaves none of its own broken.
     Private Shared ReadOnly ConnectionString As String =
-        XDocument.Load(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../src/web.config")).Descendants("add").First(Function(setting) setting.@name = "NurseStation").@connectionString
+        XDocument.Load(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../src/web.config")).Descendants("add").First(Function(setting) setting.@name = "NurseStation").@connectionString & ";Pooling=false"
 
     Public Sub New()
         Sql("TRUNCATE nurse_linetube_sett, nurse_linetube RESTART IDENTITY")
@@ -97,6 +98,23 @@ Public Class LinesTubesCareSettingsTests
     End Sub
 
     <Fact>
+    Public Sub WhenTheDatabaseCannotBeReachedChangingTheActivityAndSavingSayTheyFailed()
+        Saved(Item("Peripheral Line", "Site checked for redness"), "Assisted for Insertion", "Y")
+        Dim page As String = GetPage()
+        DatabaseReachable(False)
+        Try
+            ' The change uses up the site's connection that the database ended, so the save has to
+            ' open a new one, which the database refuses.
+            Dim changed As String = Post(page, "__EVENTTARGET", "ddlActivi", "ddlActivi", "3")
+            Assert.Contains("ShowError('Error','Failed to load data')", changed)
+            Assert.Empty(Rows(changed))
+            Assert.Contains("ShowError('Error','Failed to save')", Post(page, "btnSave", " Save [Alt+S] "))
+        Finally
+            DatabaseReachable(True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CloseRegistersTheScriptThatClosesTheWindow()
         Assert.Contains("window.close();", Post(GetPage(), "btnClose", "Close [Alt+O]"))
     End Sub
@@ -110,6 +128,19 @@ Public Class LinesTubesCareSettingsTests
             Return command.ExecuteScalar()
         End Using
     End Function
+
+    ''' <summary>
+    ''' Lets new connections into the page's database or refuses them and ends the open ones.
+    ''' </summary>
+    Private Sub DatabaseReachable(ByVal reachable As Boolean)
+        Dim server As New NpgsqlConnectionStringBuilder(ConnectionString) With {.Database = "postgres"}
+        Dim text As String = "ALTER DATABASE nursestation ALLOW_CONNECTIONS " & reachable
+        If Not reachable Then text &= "; SELECT pg_terminate_backend(pid) FROM pg_stat_activity WHERE datname = 'nursestation'"
+        Using connection As New NpgsqlConnection(server.ConnectionString), command As New NpgsqlCommand(text, connection)
+            connection.Open()
+            command.ExecuteNonQuery()
+        End Using
+    End Sub
 
     Private Function Item(ByVal line As String, ByVal description As String, Optional ByVal entdate As Date = #2026-11-20#) As Integer
         Return Sql("INSERT INTO nurse_linetube (ltc_maindesc, ltc_subdesc, ltd_entdate) VALUES (@p0, @p1, @p2) RETURNING ltn_slno", line, description, entdate)
