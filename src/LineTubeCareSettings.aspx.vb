@@ -47,11 +47,6 @@ Public Class NS_LinesTubesCareSettings
             Dim oDomain As New NurseStationBLL()
             Dim dataTab As New DataTable
 
-            Dim ltnslno As String = ""
-            Dim entdate As String = ""
-            Dim testnmae As String = ""
-            Dim mulvitamincheck As Boolean = False
-
             ' Items are looked up by the activity's text, not its numeric value.
             dataTab = oDomain.GetLineTubeDetl(ddlLine.SelectedValue.ToString.Trim, ddlActivi.SelectedItem.ToString)
             If dataTab IsNot Nothing AndAlso dataTab.Rows.Count > 0 Then
@@ -92,7 +87,6 @@ Public Class NS_LinesTubesCareSettings
     End Sub
     Public Sub Save()
         Dim lstlinetubesett As New List(Of NurseLineTubeSett)
-        Dim lstlinetubesett_grid As New List(Of NurseLineTubeSett)
         Dim oDomain As New NurseStationBLL
         Dim linetube As New NurseLineTube
         Try
