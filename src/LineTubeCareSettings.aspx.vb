@@ -103,7 +103,7 @@ Public Class NS_LinesTubesCareSettings
 
             With rptDetails
                 For i = 0 To rptDetails.Items.Count - 1
-                    Dim importtestsett As New NurseLineTubeSett
+                    Dim linetubesett As New NurseLineTubeSett
 
                     Dim chkbox As New HtmlInputCheckBox
 
@@ -114,18 +114,18 @@ Public Class NS_LinesTubesCareSettings
                     ' Unticked rows are sent as "N" rather than left out, so the save records both
                     ' states.
                     If chkbox.Checked = True Then
-                        importtestsett.ltc_status = "Y"
+                        linetubesett.ltc_status = "Y"
                     Else
-                        importtestsett.ltc_status = "N"
+                        linetubesett.ltc_status = "N"
                     End If
-                    importtestsett.ltn_slno = CType(.Items(i).FindControl("hidLtnslno"), HtmlInputHidden).Value
-                    importtestsett.lad_entdate = CType(.Items(i).FindControl("hidentdate"), HtmlInputHidden).Value
-                    linetube.ltn_slno = importtestsett.ltn_slno
-                    linetube.lad_entdate = importtestsett.lad_entdate
-                    importtestsett.ltc_maindesc = linetube.ltc_maindesc
-                    importtestsett.lac_activity = linetube.lac_activity
-                    importtestsett.lan_order = linetube.lan_order
-                    lstlinetubesett.Add(importtestsett)
+                    linetubesett.ltn_slno = CType(.Items(i).FindControl("hidLtnslno"), HtmlInputHidden).Value
+                    linetubesett.lad_entdate = CType(.Items(i).FindControl("hidentdate"), HtmlInputHidden).Value
+                    linetube.ltn_slno = linetubesett.ltn_slno
+                    linetube.lad_entdate = linetubesett.lad_entdate
+                    linetubesett.ltc_maindesc = linetube.ltc_maindesc
+                    linetubesett.lac_activity = linetube.lac_activity
+                    linetubesett.lan_order = linetube.lan_order
+                    lstlinetubesett.Add(linetubesett)
                 Next
             End With
             ' An empty repeater saves nothing and shows no message.
