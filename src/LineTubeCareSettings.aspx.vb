@@ -27,7 +27,7 @@ Public Class NS_LinesTubesCareSettings
     Private Sub LoadLineDesc()
 
         Dim oDomain As New NurseStationBLL()
-        Dim dataTab As New DataTable
+        Dim dataTab As DataTable
         Try
 
             dataTab = oDomain.GetLineDesc()
@@ -45,10 +45,10 @@ Public Class NS_LinesTubesCareSettings
     Private Sub LoadLineTubDetls()
         Try
             Dim oDomain As New NurseStationBLL()
-            Dim dataTab As New DataTable
+            Dim dataTab As DataTable
 
             ' Items are looked up by the activity's text, not its numeric value.
-            dataTab = oDomain.GetLineTubeDetl(ddlLine.SelectedValue.ToString.Trim, ddlActivi.SelectedItem.ToString)
+            dataTab = oDomain.GetLineTubeDetl(ddlLine.SelectedValue.Trim, ddlActivi.SelectedItem.ToString)
             If dataTab IsNot Nothing AndAlso dataTab.Rows.Count > 0 Then
 
                 rptDetails.DataSource = dataTab
@@ -105,7 +105,7 @@ Public Class NS_LinesTubesCareSettings
                 For i = 0 To rptDetails.Items.Count - 1
                     Dim linetubesett As New NurseLineTubeSett
 
-                    Dim chkbox As New HtmlInputCheckBox
+                    Dim chkbox As HtmlInputCheckBox
 
                     ' Every repeater row must contain chkSelect, hidLtnslno and hidentdate with
                     ' these exact ids.
@@ -149,10 +149,9 @@ Public Class NS_LinesTubesCareSettings
             ' jQuery's $ on the page.
             Script = "$(document).ready(function() {   " & Script & "});"
         End If
-        Dim cstext1 As Type = [GetType]()
         ' The key joins the current second with a random number so that two scripts registered in
         ' one request get different keys, because a repeated key registers only the first block.
-        ScriptManager.RegisterClientScriptBlock(Me, cstext1, DateTime.Now.ToString("yyyyMMddHHmmss") & CStr(Rnd(1500)), Script, True)
+        ScriptManager.RegisterClientScriptBlock(Me, [GetType](), DateTime.Now.ToString("yyyyMMddHHmmss") & CStr(Rnd(1500)), Script, True)
     End Sub
 
     Protected Sub ddlLine_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ddlLine.SelectedIndexChanged
